@@ -754,9 +754,9 @@ Public Class Form1
 
             If Ma.Success Then                                                                              'Check if input values valid
                 ErrorProvider1.Clear()
-                ' Values above the caps are clamped, not rejected: "89.5N" stores 85.0. Empty text
+                ' Values above the caps are clamped, not rejected: "95.5N" stores 90.0. Empty text
                 ' stores nothing, so the previous coordinates stay in effect.
-                latCoords = Math.Min(CDbl(Ma.Groups("Lat").Value), 85.0)
+                latCoords = Math.Min(CDbl(Ma.Groups("Lat").Value), 90.0)
                 lonCoords = Math.Min(CDbl(Ma.Groups("Lon").Value), 180.0)
                 nsRef = Ma.Groups("SN").Value.ToUpper()
                 ewRef = Ma.Groups("EW").Value.ToUpper()
