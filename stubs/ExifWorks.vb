@@ -158,37 +158,34 @@ Public Class ExifWorks
         SetProperty(id, Encoding.ASCII.GetBytes(value & Chr(0)), ExifDataTypes.AsciiString)
     End Sub
 
-    ''' <summary>The property item's value, or Nothing when the picture has none.</summary>
-    Private Function GetValue(ByVal id As Integer) As Byte()
+    ''' <summary>The property item, or Nothing when the picture has none.</summary>
+    Private Function GetItem(ByVal id As Integer) As PropertyItem
         If Array.IndexOf(picture.PropertyIdList, id) < 0 Then Return Nothing
-        Return picture.GetPropertyItem(id).Value
+        Return picture.GetPropertyItem(id)
     End Function
 
     Private Function GetString(ByVal id As Integer) As String
-        Dim data() As Byte = GetValue(id)
-        If data Is Nothing Then Return ""
-        Return Encoding.ASCII.GetString(data).TrimEnd(Chr(0)).Trim
+        Dim item As PropertyItem = GetItem(id)
+        If item Is Nothing Then Return ""
+        Return Encoding.ASCII.GetString(item.Value).TrimEnd(Chr(0)).Trim
     End Function
 
     ''' <summary>A SHORT value, or the default when the picture has none.</summary>
     Private Function GetShort(ByVal id As Integer, ByVal defaultValue As Integer) As Integer
-        Dim data() As Byte = GetValue(id)
-        If data Is Nothing OrElse data.Length < 2 Then Return defaultValue
-        Return BitConverter.ToUInt16(data, 0)
+        Dim item As PropertyItem = GetItem(id)
+        If item Is Nothing OrElse item.Value.Length < 2 Then Return defaultValue
+        Return BitConverter.ToUInt16(item.Value, 0)
     End Function
 
     ''' <summary>Rational number index of the value, signed or not; 0 when absent.</summary>
     Private Function GetRational(ByVal id As Integer, Optional ByVal index As Integer = 0) As Double
-        Dim data() As Byte = GetValue(id)
-        If data Is Nothing OrElse data.Length < index * 8 + 8 Then Return 0
-        Dim denominator As Double
-        Dim numerator As Double
-        If picture.GetPropertyItem(id).Type = ExifDataTypes.SignedRational Then
-            numerator = BitConverter.ToInt32(data, index * 8)
-            denominator = BitConverter.ToInt32(data, index * 8 + 4)
-        Else
-            numerator = BitConverter.ToUInt32(data, index * 8)
-            denominator = BitConverter.ToUInt32(data, index * 8 + 4)
+        Dim item As PropertyItem = GetItem(id)
+        If item Is Nothing OrElse item.Value.Length < index * 8 + 8 Then Return 0
+        Dim numerator As Double = BitConverter.ToUInt32(item.Value, index * 8)
+        Dim denominator As Double = BitConverter.ToUInt32(item.Value, index * 8 + 4)
+        If item.Type = ExifDataTypes.SignedRational Then
+            numerator = BitConverter.ToInt32(item.Value, index * 8)
+            denominator = BitConverter.ToInt32(item.Value, index * 8 + 4)
         End If
         If denominator = 0 Then Return 0
         Return numerator / denominator
@@ -206,7 +203,7 @@ Public Class ExifWorks
     ''' reference tag names the given hemisphere; NaN when absent.
     ''' </summary>
     Private Function GetCoordinate(ByVal refId As Integer, ByVal id As Integer, ByVal negativeRef As String) As Double
-        If GetValue(id) Is Nothing Then Return Double.NaN
+        If GetItem(id) Is Nothing Then Return Double.NaN
         Dim degrees As Double = GetRational(id, 0) + GetRational(id, 1) / 60 + GetRational(id, 2) / 3600
         If GetString(refId).ToUpper.Equals(negativeRef) Then Return -degrees
         Return degrees
@@ -354,9 +351,9 @@ Public Class ExifWorks
     ''' <summary>Metres, negative below sea level (reference tag 5 is 1); NaN when absent.</summary>
     Public ReadOnly Property Altitude() As Double
         Get
-            If GetValue(6) Is Nothing Then Return Double.NaN
-            Dim below() As Byte = GetValue(5)
-            If below IsNot Nothing AndAlso below.Length > 0 AndAlso below(0) = 1 Then Return -GetRational(6)
+            If GetItem(6) Is Nothing Then Return Double.NaN
+            Dim below As PropertyItem = GetItem(5)
+            If below IsNot Nothing AndAlso below.Value(0) = 1 Then Return -GetRational(6)
             Return GetRational(6)
         End Get
     End Property
