@@ -122,9 +122,9 @@ Public Class ExifWorks
     ''' </summary>
     Public Sub New(ByVal fileName As String)
         Dim data() As Byte = File.ReadAllBytes(fileName)
+        picture = Image.FromStream(New MemoryStream(data))
         Dim copy As String = Path.GetTempFileName
         File.WriteAllBytes(copy, data)
-        picture = Image.FromStream(New MemoryStream(data))
         Using fromFile As Image = Image.FromFile(copy)
             For Each item As PropertyItem In fromFile.PropertyItems
                 picture.SetPropertyItem(item)
