@@ -276,7 +276,7 @@ Partial Class Form1
         '
         Me.ContentsToolStripMenuItem.Image = Global.ThumbNail.My.Resources.Resources.box_open
         Me.ContentsToolStripMenuItem.Name = "ContentsToolStripMenuItem"
-        Me.ContentsToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
+        Me.ContentsToolStripMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F1
         Me.ContentsToolStripMenuItem.Size = New System.Drawing.Size(164, 22)
         Me.ContentsToolStripMenuItem.Text = "&Contents"
         '

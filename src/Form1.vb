@@ -430,7 +430,6 @@ Public Class Form1
                     ListView1.Items(i).SubItems(2).Text = TextBox1.Text.Trim
                     If File.Exists(thisNode & "\" & currentFile) Then
                         useFile(thisNode & "\" & currentFile, True)
-                        Label3.Text = "File keywords successfully updated."
                     Else
                         Label3.Text = "File '" & thisNode & "\" & currentFile & "' cannot be found."
                     End If
@@ -444,8 +443,8 @@ Public Class Form1
 
     ''' <summary>
     ''' With write False, returns the first frame's metadata comment or "*". With write True, writes
-    ''' TextBox1's text as the comment and returns "*". Any failure sets Label3 and returns "*", and
-    ''' a Nothing path returns "*" at once.
+    ''' TextBox1's text as the comment and returns "*". Success and any failure set Label3 and return
+    ''' "*", and a Nothing path returns "*" at once.
     ''' </summary>
     Private Function useFile(ByVal value As String, ByVal write As Boolean) As String
         Dim resultData As String = "*"
@@ -486,6 +485,7 @@ Public Class Form1
                             resultData = "*"
                             Try                                                                 'Save the b/g temp working file over original,
                                 File.Copy(tmpFile, value, True)                                 'then remove the temp working file.
+                                Label3.Text = "File keywords successfully updated."
                                 imgSource.Close()
                             Catch Ex As UnauthorizedAccessException
                                 Label3.Text = "Error 366: Selected file is Read Only."
@@ -529,6 +529,7 @@ Public Class Form1
             Dim contextItems As System.Windows.Forms.Control = ContextMenuStrip2.SourceControl
             ' Details are shown only when the menu was opened on the list or the preview.
             If ListView1.Items.Count > 0 AndAlso (contextItems.Name.ToString.Equals("ListView1") Or contextItems.Name.ToString.Equals("PictureBox1")) Then
+                Dim exif As ExifWorks = Nothing
                 Try
                     Dim resultcam As Bitmap = My.Resources.camera.ToBitmap
                     Dim resultpen As Bitmap = My.Resources.tips.ToBitmap
@@ -537,7 +538,7 @@ Public Class Form1
                     Dim resultDate As Bitmap = My.Resources.date_and_time.ToBitmap
                     Dim valueF, valueE, valueD, valueC, valueB, valueA, valueG, valueH As String
 
-                    Dim exif As ExifWorks = New ExifWorks(myFile)
+                    exif = New ExifWorks(myFile)
 
                     valueA = exif.EquipmentMaker
                     If valueA.Equals("") Then valueA = "N/A"
@@ -601,6 +602,7 @@ Public Class Form1
                     Next
                     exif.Dispose()
                 Catch ex As Exception
+                    If exif IsNot Nothing Then exif.Dispose()
                 End Try
             End If
             e.Cancel = False
@@ -756,8 +758,8 @@ Public Class Form1
                 ErrorProvider1.Clear()
                 ' Values above the caps are clamped, not rejected: "95.5N" stores 90.0. Empty text
                 ' stores nothing, so the previous coordinates stay in effect.
-                latCoords = Math.Min(CDbl(Ma.Groups("Lat").Value), 90.0)
-                lonCoords = Math.Min(CDbl(Ma.Groups("Lon").Value), 180.0)
+                latCoords = Math.Min(Val(Ma.Groups("Lat").Value), 90.0)
+                lonCoords = Math.Min(Val(Ma.Groups("Lon").Value), 180.0)
                 nsRef = Ma.Groups("SN").Value.ToUpper()
                 ewRef = Ma.Groups("EW").Value.ToUpper()
             Else
@@ -779,14 +781,17 @@ Public Class Form1
                 Label3.Text = "Error 635: file '" & currentFile & "' cannot be found."
                 Beep()
                 Exit Sub
+            ElseIf nsRef Is Nothing Then
+                Label3.Text = "No GPS data entered; please enter e.g. 51.507N 0.127W."
+                Beep()
+                Exit Sub
             End If
 
             Dim newFile As String = My.Computer.FileSystem.GetTempFileName
             Try
-                ' The GPS data is added to workFile, the temp copy made by the last GetImage call,
-                ' and the result is then copied over myFile. The picture written to myFile is
-                ' therefore whichever one was last previewed.
-                Dim exif As ExifWorks = New ExifWorks(workFile)                                     'Add GPS data to target file:
+                ' The GPS data is added to the picture as myFile holds it now, so keywords saved
+                ' since it was previewed are kept, and the result is then copied over myFile.
+                Dim exif As ExifWorks = New ExifWorks(myFile)                                       'Add GPS data to target file:
                 Dim imageDotNet As Image = exif._Image
                 ' Tags 1 to 4 are the EXIF GPS tags LatitudeRef, Latitude, LongitudeRef and
                 ' Longitude. The refs carry the hemisphere, so the numbers are stored unsigned.
@@ -844,7 +849,7 @@ Public Class Form1
         Dim deg, min, sec As Double
         ' The sign is dropped because the N/S or E/W letter carries the hemisphere.
         Dim temp As Double = Math.Abs(doubleVal)
-        Dim ByteArray(24) As Byte
+        Dim ByteArray(23) As Byte
 
         deg = Math.Truncate(temp)
         temp = (temp - deg) * 60
@@ -885,13 +890,13 @@ Public Class Form1
             Beep()
         Else
             Dim exif As ExifWorks = New ExifWorks(myFile)
-            Dim valueG As String = CheckData("gps", exif.Latitude.ToString)
-            Dim valueH As String = CheckData("gps", exif.Longitude.ToString)
+            Dim valueG As String = CheckData("gps", exif.Latitude.ToString(Globalization.CultureInfo.InvariantCulture))
+            Dim valueH As String = CheckData("gps", exif.Longitude.ToString(Globalization.CultureInfo.InvariantCulture))
+            exif.Dispose()
 
             If valueG.Equals("(No GPS Data)") Or valueH.Equals("(No GPS Data)") Then
                 Label3.Text = "Selected picture contains no GPS data."
             Else
-                exif.Dispose()
                 Me.Cursor = Cursors.WaitCursor
                 Label3.Text = "Checking Internet connection, please wait..."
                 My.Application.DoEvents()
