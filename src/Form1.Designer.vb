@@ -30,7 +30,7 @@ Partial Class Form1
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
-        Me.CMS1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SetAsDefaultToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ClearToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ListView1 = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -94,7 +94,7 @@ Partial Class Form1
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripSeparator1, Me.CMS1, Me.ClearToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripSeparator1, Me.SetAsDefaultToolStripMenuItem, Me.ClearToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(221, 76)
         '
@@ -110,12 +110,12 @@ Partial Class Form1
         Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
         Me.ToolStripSeparator1.Size = New System.Drawing.Size(217, 6)
         '
-        'CMS1
+        'SetAsDefaultToolStripMenuItem
         '
-        Me.CMS1.Name = "CMS1"
-        Me.CMS1.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.D), System.Windows.Forms.Keys)
-        Me.CMS1.Size = New System.Drawing.Size(220, 22)
-        Me.CMS1.Text = "Set As Default"
+        Me.SetAsDefaultToolStripMenuItem.Name = "SetAsDefaultToolStripMenuItem"
+        Me.SetAsDefaultToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.D), System.Windows.Forms.Keys)
+        Me.SetAsDefaultToolStripMenuItem.Size = New System.Drawing.Size(220, 22)
+        Me.SetAsDefaultToolStripMenuItem.Text = "Set As Default"
         '
         'ClearToolStripMenuItem
         '
@@ -389,7 +389,7 @@ Partial Class Form1
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents CMS1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetAsDefaultToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DriveToolStripMenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents DriveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DrivesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

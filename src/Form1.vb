@@ -54,11 +54,11 @@ Public Class Form1
             'Find the installed .Net Framework version:
             Dim win As String = Environment.GetEnvironmentVariable("windir", EnvironmentVariableTarget.Machine)
             Dim netDir As String() = Directory.GetDirectories(win & "\Microsoft.NET\Framework")
-            For Each version As String In netDir
+            For Each netFolder As String In netDir
                 ' Only folders named like "...\Framework\vX.Y..." match, and the 3 characters
                 ' after "\v" are kept, e.g. "v4.0.30319" gives "4.0". The last matching folder in
                 ' enumeration order wins.
-                If version.Contains("k\v") Then minVersion = Mid(Replace(version, win & "\Microsoft.NET\Framework\v", ""), 1, 3)
+                If netFolder.Contains("k\v") Then minVersion = Mid(Replace(netFolder, win & "\Microsoft.NET\Framework\v", ""), 1, 3)
             Next
         Catch ex As Exception
         End Try
@@ -146,7 +146,7 @@ Public Class Form1
 
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         If loading = True Then Exit Sub
-        Dim valueA, modDate, resultData, type As String : valueA = "" : resultData = "   " : type = "   "
+        Dim keywords, modDate, resultData, type As String : keywords = "" : resultData = "   " : type = "   "
         PictureBox1.BorderStyle = BorderStyle.Fixed3D
 
         If TreeView1.SelectedNode.Nodes.Count = 1 AndAlso TreeView1.SelectedNode.Nodes(0).Text = "Loading..." Then
@@ -200,8 +200,8 @@ Public Class Form1
                         ListView1.Items(index).SubItems.Add(resultData)
                         ' useFile returns "*" when there is no comment or the file cannot be
                         ' decoded as JPEG, so BMP and PNG files always get "*".
-                        valueA = useFile(img, False)
-                        ListView1.Items(index).SubItems(2).Text = valueA.Trim
+                        keywords = useFile(img, False)
+                        ListView1.Items(index).SubItems(2).Text = keywords.Trim
                         ListView1.Items(index).SubItems.Add(type)
                         index += 1
                     End If
@@ -358,7 +358,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub ContextMenuStrip1_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles CMS1.Click, ClearToolStripMenuItem.Click
+    Private Sub ContextMenuStrip1_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles SetAsDefaultToolStripMenuItem.Click, ClearToolStripMenuItem.Click
         Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         Dim currentFolder As String = TreeView1.SelectedNode.FullPath.ToString()
         My.Application.DoEvents()
@@ -377,7 +377,7 @@ Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub WindowNewMenu_Click(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub DriveMenuItem_Click(ByVal sender As System.Object, ByVal e As EventArgs)
         Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         Label3.Text = ""
         Label1.Text = ""
@@ -526,9 +526,9 @@ Public Class Form1
             Catch ex As Exception
             End Try
 
-            Dim contextItems As System.Windows.Forms.Control = ContextMenuStrip2.SourceControl
+            Dim sourceControl As System.Windows.Forms.Control = ContextMenuStrip2.SourceControl
             ' Details are shown only when the menu was opened on the list or the preview.
-            If ListView1.Items.Count > 0 AndAlso (contextItems.Name.ToString.Equals("ListView1") Or contextItems.Name.ToString.Equals("PictureBox1")) Then
+            If ListView1.Items.Count > 0 AndAlso (sourceControl.Name.ToString.Equals("ListView1") Or sourceControl.Name.ToString.Equals("PictureBox1")) Then
                 Dim exif As ExifWorks = Nothing
                 Try
                     Dim resultcam As Bitmap = My.Resources.camera.ToBitmap
@@ -536,46 +536,46 @@ Public Class Form1
                     Dim resultzoom As Bitmap = My.Resources.zoom.ToBitmap
                     Dim resultInfo As Bitmap = My.Resources.Info32.ToBitmap
                     Dim resultDate As Bitmap = My.Resources.date_and_time.ToBitmap
-                    Dim valueF, valueE, valueD, valueC, valueB, valueA, valueG, valueH As String
+                    Dim model, software, flash, aperture, orientation, maker, dimensions, resolution As String
 
                     exif = New ExifWorks(myFile)
 
-                    valueA = exif.EquipmentMaker
-                    If valueA.Equals("") Then valueA = "N/A"
+                    maker = exif.EquipmentMaker
+                    If maker.Equals("") Then maker = "N/A"
 
-                    valueF = exif.EquipmentModel
-                    If valueF.Equals("") Then valueF = "N/A"
+                    model = exif.EquipmentModel
+                    If model.Equals("") Then model = "N/A"
 
                     ' Enum.GetName returns Nothing for a value not in the enum. CheckData then
                     ' throws, and the Catch leaves the menu empty.
-                    valueD = CheckData("flash", System.Enum.GetName(GetType(ExifWorks.FlashModes), exif.FlashMode))
+                    flash = CheckData("flash", System.Enum.GetName(GetType(ExifWorks.FlashModes), exif.FlashMode))
 
-                    valueG = exif.Width & " x " & exif.Height & " px"
+                    dimensions = exif.Width & " x " & exif.Height & " px"
 
-                    valueE = exif.Software
-                    If valueE.Equals("") Then valueE = "N/A"
+                    software = exif.Software
+                    If software.Equals("") Then software = "N/A"
 
-                    valueC = CheckData("appt", "F" & exif.Aperture.ToString("N2"))
+                    aperture = CheckData("appt", "F" & exif.Aperture.ToString("N2"))
 
-                    valueH = exif.ResolutionX & " x " & exif.ResolutionY & " dpi"
+                    resolution = exif.ResolutionX & " x " & exif.ResolutionY & " dpi"
 
-                    valueB = System.Enum.GetName(GetType(ExifWorks.Orientations), exif.Orientation)
-                    Dim valueM = System.Enum.GetName(GetType(ExifWorks.ExposurePrograms), exif.ExposureProgram)
-                    Dim valueL = System.Enum.GetName(GetType(ExifWorks.ExposureMeteringModes), exif.ExposureMeteringMode)
-                    Dim valueN As String = exif.ExposureTime.ToString("N4") & " s"
-                    Dim valueQ As String = exif.ISO
-                    Dim valueJ As String = CheckData("dist", exif.SubjectDistance.ToString("N2") & " m")
-                    Dim valueP As String = exif.FocalLength
-                    Dim valueS As String = CheckData("light", System.Enum.GetName(GetType(ExifWorks.LightSources), exif.LightSource))
+                    orientation = System.Enum.GetName(GetType(ExifWorks.Orientations), exif.Orientation)
+                    Dim exposureProgram = System.Enum.GetName(GetType(ExifWorks.ExposurePrograms), exif.ExposureProgram)
+                    Dim meteringMode = System.Enum.GetName(GetType(ExifWorks.ExposureMeteringModes), exif.ExposureMeteringMode)
+                    Dim exposureTime As String = exif.ExposureTime.ToString("N4") & " s"
+                    Dim iso As String = exif.ISO
+                    Dim distance As String = CheckData("dist", exif.SubjectDistance.ToString("N2") & " m")
+                    Dim focalLength As String = exif.FocalLength
+                    Dim lightSource As String = CheckData("light", System.Enum.GetName(GetType(ExifWorks.LightSources), exif.LightSource))
 
-                    Dim valueV As String = CheckData("date", exif.DateTimeLastModified.ToString)
-                    Dim valueU As String = CheckData("date", exif.DateTimeOriginal.ToString)
-                    Dim valueY As String = CheckData("gps", exif.Latitude.ToString)
-                    Dim valueX As String = CheckData("gps", exif.Longitude.ToString)
+                    Dim modified As String = CheckData("date", exif.DateTimeLastModified.ToString)
+                    Dim original As String = CheckData("date", exif.DateTimeOriginal.ToString)
+                    Dim latitude As String = CheckData("gps", exif.Latitude.ToString)
+                    Dim longitude As String = CheckData("gps", exif.Longitude.ToString)
 
-                    Dim valueO As String = exif.ExposureBias.ToString & " Step"
+                    Dim exposureBias As String = exif.ExposureBias.ToString & " Step"
 
-                    Dim valueK As String = CheckData("alt", exif.Altitude.ToString)
+                    Dim altitude As String = CheckData("alt", exif.Altitude.ToString)
 
                     ContextMenuStrip2.Items.Clear()
                     ContextMenuStrip2.BackColor = Color.LightBlue
@@ -587,9 +587,9 @@ Public Class Form1
                         "Exposure(Time):", "Exposure(Bias):", "ISO Sensitivity:", "Dimensions:",
                         "Subject Distance:", "Focal Length:", "Light Source (WB):", "Date/Time:", "Original:", "Latitude:",
                         "Longitude:", "Altitude:"}
-                    Dim metaInfo() As String = {currentFile, valueA, valueF, valueE, valueD, valueC,
-                        valueH, valueB, valueM, valueL, valueN, valueO,
-                        valueQ, valueG, valueJ, valueP, valueS, valueV, valueU, valueY, valueX, valueK}
+                    Dim metaInfo() As String = {currentFile, maker, model, software, flash, aperture,
+                        resolution, orientation, exposureProgram, meteringMode, exposureTime, exposureBias,
+                        iso, dimensions, distance, focalLength, lightSource, modified, original, latitude, longitude, altitude}
                     Dim imageInfo() As Image = {resultInfo, resultcam, Nothing, Nothing, resultpen, Nothing, Nothing, Nothing, Nothing,
                         Nothing, Nothing, Nothing, Nothing, Nothing, resultzoom, Nothing, Nothing, resultDate, Nothing, Nothing, Nothing, Nothing}
 
@@ -732,7 +732,7 @@ Public Class Form1
                 ' node.
                 Dim toolStripItemToAdd As String = "(Drive " & drive.Name.Replace("\", ")")
                 driveInfo.Add(toolStripItemToAdd, drive.Name)                            'Key=description; value=drive letter.
-                Dim y As New ToolStripMenuItem(toolStripItemToAdd, Nothing, AddressOf Me.WindowNewMenu_Click)
+                Dim y As New ToolStripMenuItem(toolStripItemToAdd, Nothing, AddressOf Me.DriveMenuItem_Click)
                 DrivesToolStripMenuItem.DropDownItems.Add(y)
                 y.ShortcutKeyDisplayString = drive.VolumeLabel
                 y.BackColor = Color.LightBlue
@@ -750,18 +750,18 @@ Public Class Form1
             ' Accepts e.g. "51.507N 0.127W". Latitude has 1–2 integer digits and longitude 1–3,
             ' both need a decimal point with 1–3 fraction digits, and letters may be either case.
             ' The space between the parts is optional.
-            Dim vhreg As New Regex("^(?<Lat>\d{1,2}\.\d{1,3})(?<SN>[SN])\s*(?<Lon>\d{1,3}\.\d{1,3})(?<EW>[EW])$", RegexOptions.IgnoreCase)
+            Dim coordsRegex As New Regex("^(?<Lat>\d{1,2}\.\d{1,3})(?<SN>[SN])\s*(?<Lon>\d{1,3}\.\d{1,3})(?<EW>[EW])$", RegexOptions.IgnoreCase)
             Dim vh As String = TextBox2.Text
-            Dim Ma As Match = vhreg.Match(vh)
+            Dim coords As Match = coordsRegex.Match(vh)
 
-            If Ma.Success Then                                                                              'Check if input values valid
+            If coords.Success Then                                                                          'Check if input values valid
                 ErrorProvider1.Clear()
                 ' Values above the caps are clamped, not rejected: "95.5N" stores 90.0. Empty text
                 ' stores nothing, so the previous coordinates stay in effect.
-                latCoords = Math.Min(Val(Ma.Groups("Lat").Value), 90.0)
-                lonCoords = Math.Min(Val(Ma.Groups("Lon").Value), 180.0)
-                nsRef = Ma.Groups("SN").Value.ToUpper()
-                ewRef = Ma.Groups("EW").Value.ToUpper()
+                latCoords = Math.Min(Val(coords.Groups("Lat").Value), 90.0)
+                lonCoords = Math.Min(Val(coords.Groups("Lon").Value), 180.0)
+                nsRef = coords.Groups("SN").Value.ToUpper()
+                ewRef = coords.Groups("EW").Value.ToUpper()
             Else
                 ' Cancelling keeps focus in TextBox2 until the text is valid or cleared.
                 e.Cancel = True                                                                             'If not, then set error provider.
@@ -890,11 +890,11 @@ Public Class Form1
             Beep()
         Else
             Dim exif As ExifWorks = New ExifWorks(myFile)
-            Dim valueG As String = CheckData("gps", exif.Latitude.ToString(Globalization.CultureInfo.InvariantCulture))
-            Dim valueH As String = CheckData("gps", exif.Longitude.ToString(Globalization.CultureInfo.InvariantCulture))
+            Dim latitude As String = CheckData("gps", exif.Latitude.ToString(Globalization.CultureInfo.InvariantCulture))
+            Dim longitude As String = CheckData("gps", exif.Longitude.ToString(Globalization.CultureInfo.InvariantCulture))
             exif.Dispose()
 
-            If valueG.Equals("(No GPS Data)") Or valueH.Equals("(No GPS Data)") Then
+            If latitude.Equals("(No GPS Data)") Or longitude.Equals("(No GPS Data)") Then
                 Label3.Text = "Selected picture contains no GPS data."
             Else
                 Me.Cursor = Cursors.WaitCursor
@@ -917,8 +917,8 @@ Public Class Form1
                     Dim newTarget As System.Text.StringBuilder = New System.Text.StringBuilder
                     ' "%2C" is the URL-encoded comma between latitude and longitude.
                     newTarget.Append("http://maps.google.com/maps?q=")
-                    newTarget.Append(valueG & "%2C")
-                    newTarget.Append(valueH)
+                    newTarget.Append(latitude & "%2C")
+                    newTarget.Append(longitude)
                     ' True opens the address in a new browser window instead of the hidden
                     ' WebBrowser control.
                     browser.Navigate(newTarget.ToString, True)

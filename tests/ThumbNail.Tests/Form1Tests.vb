@@ -49,7 +49,7 @@ Public Class Form1Tests
     Public Sub SetAsDefaultAndClearStoreTheStartFolder()
         Using form As New Form1
             form.TreeView1.SelectedNode = form.TreeView1.Nodes.Add("(Drive C:)").Nodes.Add("Photos")
-            form.CMS1.PerformClick()
+            form.SetAsDefaultToolStripMenuItem.PerformClick()
             Assert.Equal("(Drive C:)\Photos", Global.ThumbNail.My.MySettings.Default.defaultPath)
             form.ClearToolStripMenuItem.PerformClick()
             Assert.Equal("Blank", Global.ThumbNail.My.MySettings.Default.defaultPath)
