@@ -87,18 +87,18 @@ Public Class Form1
             TreeView1.ContextMenuStrip = ContextMenuStrip1
 
             'If this program has been run before, and there is a saved, valid application start-up folder, load the Treeview with that folder:
-            If Not My.Settings.defaultPath.ToString.Equals("Blank") Then
+            If Not My.Settings.defaultPath.Equals("Blank") Then
                 ' defaultPath has the form "(Drive X:)\folder..." as saved by
                 ' ContextMenuStrip1_Click. "(Drive " is 7 characters, so Substring(7, 2) yields
                 ' "X:". Example: "(Drive D:)\Photos" gives "D:" and tmpFolder "D:\Photos".
-                Dim tmpDrive As String = My.Settings.defaultPath.ToString.Substring(7, 2)
+                Dim tmpDrive As String = My.Settings.defaultPath.Substring(7, 2)
                 Dim tmpFolder As String = My.Settings.defaultPath.Replace("(Drive " & tmpDrive & ")", tmpDrive)
                 If IO.Directory.Exists(tmpFolder) Then
                     LoadTreeview("(Drive " & tmpDrive & ")", tmpDrive & "\", Nothing)
                     TreeView1.SelectedNode = TreeView1.Nodes(0)
                     ' A bare drive such as "(Drive D:)" becomes "D:" and needs no further
                     ' navigation.
-                    If Not tmpFolder.EndsWith(":") Then GetNode(My.Settings.defaultPath.ToString)
+                    If Not tmpFolder.EndsWith(":") Then GetNode(My.Settings.defaultPath)
                 Else
                     My.Settings.defaultPath = "Blank"
                     My.Settings.Save()
@@ -114,7 +114,7 @@ Public Class Form1
 
     Private Sub AddAllFolders(ByVal TNode As TreeNode, ByVal FolderPath As String, ByVal item As ToolStripMenuItem)
         If IO.Directory.Exists(FolderPath) = False Then
-            Label3.Text = "Error 059: Drive [" & FolderPath.ToString & "] is not available."
+            Label3.Text = "Error 059: Drive [" & FolderPath & "] is not available."
             Try
                 System.Media.SystemSounds.Exclamation.Play()
             Catch ex As Exception
@@ -172,7 +172,7 @@ Public Class Form1
             ImageList1.Images.Clear()
             ' Example: "(Drive D:)\Photos" becomes "D:\Photos", and the root becomes "D:".
             ' thisNode is joined to file names with "\" throughout, so it never ends in "\".
-            thisNode = e.Node.FullPath.ToString.Replace("(Drive " & drive & ")", drive)
+            thisNode = e.Node.FullPath.Replace("(Drive " & drive & ")", drive)
             Label1.Text = "[Folder] " & thisNode
             Label3.Text = "Loading image files - please wait..."
             My.Application.DoEvents()
@@ -181,19 +181,18 @@ Public Class Form1
             Dim index As Integer = 0
 
             Try
-                Dim NumObjects As Integer = (IO.Directory.GetFiles(dir)).Count
                 For Each img As String In IO.Directory.GetFiles(dir)
                     Dim ext As String = Path.GetExtension(img)
                     If ext.ToUpper.Equals(".JPG") Or ext.ToUpper.Equals(".JPEG") Or ext.ToUpper.Equals(".BMP") Or ext.ToUpper.Equals(".PNG") Then
                         Dim icn As GetFileIcon = New GetFileIcon(img)
                         ' ImageList1 and ListView1 are cleared together and filled in the same
                         ' order, so index is both the image index and the item index.
-                        ImageList1.Images.Add(img.ToString, icn.Icon)
+                        ImageList1.Images.Add(img, icn.Icon)
                         ListView1.Items.Add(img.Substring(img.LastIndexOf("\"c) + 1), index)
 
                         Dim fdate As Date = System.IO.File.GetLastWriteTime(img)
                         modDate = fdate.ToString
-                        ListView1.Items(index).SubItems.Add(modDate.ToString)
+                        ListView1.Items(index).SubItems.Add(modDate)
                         ' The sub-item layout is fixed: 0 name, 1 date, 2 keywords (a hidden
                         ' column of width 0), 3 search result. Button1, Button2 and the click
                         ' handlers index into it by number.
@@ -254,22 +253,22 @@ Public Class Form1
         TextBox1.Text = ""
         Label3.Text = ""
         If item IsNot Nothing Then
-            myFile = thisNode & "\" & item.SubItems(0).Text.ToString
-            currentFile = item.SubItems(0).Text.Trim.ToString
+            myFile = thisNode & "\" & item.SubItems(0).Text
+            currentFile = item.SubItems(0).Text.Trim
             Label1.Text = myFile
 
             GetImage(thisNode & "\" & item.SubItems(0).Text)
             TextBox1.Text = item.SubItems(2).Text.Replace("*", "").Trim
             TextBox1.Text = TextBox1.Text.Replace(Chr(0), "")
             TextBox1.Select(0, 0)
-            ToolTip1.SetToolTip(Me.Button2, "Save comments to picture " & item.SubItems(0).Text.ToString)
-            ToolTip1.SetToolTip(Me.gpsButton, "Save GPS data to picture " & item.SubItems(0).Text.ToString)
+            ToolTip1.SetToolTip(Me.Button2, "Save comments to picture " & item.SubItems(0).Text)
+            ToolTip1.SetToolTip(Me.gpsButton, "Save GPS data to picture " & item.SubItems(0).Text)
         End If
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If ListView1.Items.Count = 0 Then
-            Label3.Text = ("No pictures available for search.")
+            Label3.Text = "No pictures available for search."
             Beep()
         Else
             TextBox1.Text = TextBox1.Text.Replace("*", "")
@@ -279,7 +278,6 @@ Public Class Form1
             Dim searchString() As String = TextBox1.Text.ToUpper.Split()
             Dim SearchValue As Integer = searchString.Length
             Dim Counter As Integer = 0
-            Dim lastRefreshIndex As Integer = 0
             Dim fileCount As Integer = 0
             Label3.Text = ""
 
@@ -310,7 +308,6 @@ Public Class Form1
                             ListView1.Items(j).SubItems(3).Text = "Match"
                             fileCount = fileCount + 1
                             Label3.Text = "A total of " & fileCount & " pictures found with matching keywords."
-                            lastRefreshIndex = j
                         End If
                     End If
                 Catch ex As Exception
@@ -337,7 +334,7 @@ Public Class Form1
             ' after sorting.
             GetImage(thisNode & "\" & ListView1.Items(0).Text)
             ListView1.TopItem = ListView1.Items(0)
-            Label1.Text = (thisNode & "\" & ListView1.Items(0).Text.ToString)
+            Label1.Text = thisNode & "\" & ListView1.Items(0).Text
             TextBox1.Text = ListView1.Items(0).SubItems(2).Text.Replace("*", "").Trim
             ' Clearing currentFile means Save and Set need a new click on a file.
             currentFile = Nothing
@@ -360,7 +357,7 @@ Public Class Form1
 
     Private Sub ContextMenuStrip1_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles SetAsDefaultToolStripMenuItem.Click, ClearToolStripMenuItem.Click
         Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        Dim currentFolder As String = TreeView1.SelectedNode.FullPath.ToString()
+        Dim currentFolder As String = TreeView1.SelectedNode.FullPath
         My.Application.DoEvents()
 
         ' The action is chosen by the menu item's text, so renaming "Set As Default" or "Clear"
@@ -407,7 +404,7 @@ Public Class Form1
         ' drive must be set before AddAllFolders, since AfterSelect uses it to turn the root label
         ' back into a path.
         drive = text.Replace("\", "")
-        Tnode = TreeView1.Nodes.Add((value))
+        Tnode = TreeView1.Nodes.Add(value)
         PictureBox1.Image = My.Resources.oranges
         AddAllFolders(Tnode, text, item)
         Tnode.Expand() 'Display the dir contents at once
@@ -448,7 +445,6 @@ Public Class Form1
     ''' </summary>
     Private Function useFile(ByVal value As String, ByVal write As Boolean) As String
         Dim resultData As String = "*"
-        Dim tmpFile As String = tmpUseFile                  'Reduce potential memory leaks.
 
         If value IsNot Nothing Then
             Try
@@ -475,16 +471,16 @@ Public Class Form1
                             metadata.Comment = TextBox1.Text.Trim
                             ' The pixels are re-encoded by JpegBitmapEncoder; thumbnail and colour
                             ' contexts are carried over from the source frame.
-                            WPFEnc.Frames.Add(BitmapFrame.Create(CType(WPFPic.Frames(0), BitmapSource), WPFPic.Frames(0).Thumbnail, metadata, WPFPic.Frames(0).ColorContexts))
+                            WPFEnc.Frames.Add(BitmapFrame.Create(WPFPic.Frames(0), WPFPic.Frames(0).Thumbnail, metadata, WPFPic.Frames(0).ColorContexts))
                             'Write out a b/g temp working file (image, thumbnail, metadata, colour context)
 
-                            Using tmpFileStream As FileStream = File.Open(tmpFile, FileMode.Create, FileAccess.ReadWrite)
+                            Using tmpFileStream As FileStream = File.Open(tmpUseFile, FileMode.Create, FileAccess.ReadWrite)
                                 WPFEnc.Save(tmpFileStream)
                                 'Save changes to disk.
                             End Using
                             resultData = "*"
                             Try                                                                 'Save the b/g temp working file over original,
-                                File.Copy(tmpFile, value, True)                                 'then remove the temp working file.
+                                File.Copy(tmpUseFile, value, True)                              'then remove the temp working file.
                                 Label3.Text = "File keywords successfully updated."
                                 imgSource.Close()
                             Catch Ex As UnauthorizedAccessException
@@ -505,7 +501,7 @@ Public Class Form1
                         Return resultData
                     End If
                 End Using
-                DelFile(tmpFile)                    'Need to establish as temp file here and remove in any calling functions.
+                DelFile(tmpUseFile)                 'Need to establish as temp file here and remove in any calling functions.
             Catch ex As Exception
                 Label3.Text = "Error 368: Unable to access file."
             End Try
@@ -528,7 +524,7 @@ Public Class Form1
 
             Dim sourceControl As System.Windows.Forms.Control = ContextMenuStrip2.SourceControl
             ' Details are shown only when the menu was opened on the list or the preview.
-            If ListView1.Items.Count > 0 AndAlso (sourceControl.Name.ToString.Equals("ListView1") Or sourceControl.Name.ToString.Equals("PictureBox1")) Then
+            If ListView1.Items.Count > 0 AndAlso (sourceControl.Name.Equals("ListView1") Or sourceControl.Name.Equals("PictureBox1")) Then
                 Dim exif As ExifWorks = Nothing
                 Try
                     Dim resultcam As Bitmap = My.Resources.camera.ToBitmap
@@ -580,8 +576,8 @@ Public Class Form1
                     ContextMenuStrip2.Items.Clear()
                     ContextMenuStrip2.BackColor = Color.LightBlue
 
-                    ' picInfo, metaInfo and imageInfo are matched by position and must each hold
-                    ' 22 entries for the loop below.
+                    ' picInfo, metaInfo and imageInfo are matched by position, so they must be
+                    ' the same length.
                     Dim picInfo() As String = {"Picture:", "Camera Make:", "Camera Model:", "Software:", "Flash:",
                         "Aperture:", "Resolution:", "Orientation:", "Exposure(Prog):", "Exposure(Mode):",
                         "Exposure(Time):", "Exposure(Bias):", "ISO Sensitivity:", "Dimensions:",
@@ -593,7 +589,7 @@ Public Class Form1
                     Dim imageInfo() As Image = {resultInfo, resultcam, Nothing, Nothing, resultpen, Nothing, Nothing, Nothing, Nothing,
                         Nothing, Nothing, Nothing, Nothing, Nothing, resultzoom, Nothing, Nothing, resultDate, Nothing, Nothing, Nothing, Nothing}
 
-                    For i As Integer = 0 To 21
+                    For i As Integer = 0 To picInfo.Length - 1
                         Dim y As New ToolStripMenuItem(picInfo(i), imageInfo(i))
                         y.ShortcutKeyDisplayString = metaInfo(i)
                         ContextMenuStrip2.Items.Add(y)
@@ -751,8 +747,7 @@ Public Class Form1
             ' both need a decimal point with 1–3 fraction digits, and letters may be either case.
             ' The space between the parts is optional.
             Dim coordsRegex As New Regex("^(?<Lat>\d{1,2}\.\d{1,3})(?<SN>[SN])\s*(?<Lon>\d{1,3}\.\d{1,3})(?<EW>[EW])$", RegexOptions.IgnoreCase)
-            Dim vh As String = TextBox2.Text
-            Dim coords As Match = coordsRegex.Match(vh)
+            Dim coords As Match = coordsRegex.Match(TextBox2.Text)
 
             If coords.Success Then                                                                          'Check if input values valid
                 ErrorProvider1.Clear()
@@ -835,8 +830,7 @@ Public Class Form1
     End Sub
 
     Private Function intToByteArray(ByVal int As Integer) As Byte()
-        Dim arr As Byte() = BitConverter.GetBytes(int)
-        Return arr
+        Return BitConverter.GetBytes(int)
     End Function
 
     ''' <summary>
@@ -904,7 +898,7 @@ Public Class Form1
                 Try
                     ' A DNS lookup serves as the connection check; on failure the browser is never
                     ' started.
-                    Dim testDNS As System.Net.IPHostEntry = System.Net.Dns.GetHostEntry("www.yahoo.com")
+                    System.Net.Dns.GetHostEntry("www.yahoo.com")
                     Label3.Text = "Internet connection established; starting browser..."
                 Catch Ex As Exception
                     Label3.Text = "No Internet connection detected."
